@@ -111,7 +111,8 @@ Public Class eTax_AM
         Parameter.Add("request_file", "PDF")
         Parameter.Add("request_status", "YES")
 
-        Return ""
+        json = JsonConvert.SerializeObject(Parameter)
+        Return json
     End Function
 
 

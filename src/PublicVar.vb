@@ -112,7 +112,7 @@ Module PublicVar
         Dim sql As String
         Dim tb As DataTable
 
-        Dim con As SqlConnection = ConnectSqlServer("192.168.0.4", "WebSP", "sa", "YOUR_PASSWORD")
+        Dim con As SqlConnection = ConnectSqlServer(ConfigurationManager.AppSettings("dbServerERP"), "WebSP", "sa", "YOUR_PASSWORD")
 
         '*** อ่านเวลาจาก Database Server
         sql = "Select TOP 1 Getdate() AS CurDate From Employee"

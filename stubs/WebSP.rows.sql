@@ -1,0 +1,2 @@
+-- Sample rows for the SQL Server stand-in's WebSP database.
+INSERT INTO Employee VALUES (1001);
