@@ -23,12 +23,12 @@ Public Class FrmSelectAddr
         LoadAmphur = GetDataTable(Sql, Conn)
     End Function
 
-    Public Function LoadDistrict(Amphur As String) As DataTable
+    Public Function LoadDistrict(Amphur As String, Province_ID As Long) As DataTable
         Dim Sql As String
         Sql = "SELECT DISTINCT District FROM EMProvince_Code"
-        Sql = Sql & " WHERE Amphur=@Amphur"
+        Sql = Sql & " WHERE Amphur=@Amphur AND Province_ID=@Province_ID"
         Sql = Sql & " ORDER BY District"
-        LoadDistrict = GetDataTable(Sql, Conn, New SqlParameter("@Amphur", If(Amphur, "")))
+        LoadDistrict = GetDataTable(Sql, Conn, New SqlParameter("@Amphur", If(Amphur, "")), New SqlParameter("@Province_ID", Province_ID))
     End Function
 
     Private Sub TxtPostCode_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtPostCode.KeyPress
@@ -54,8 +54,9 @@ Public Class FrmSelectAddr
         End If
     End Sub
 
-    Private Sub LstProvince_MouseClick(sender As Object, e As MouseEventArgs) Handles LstProvince.MouseClick
-        ' MouseClick also fires on the empty area of the list, with nothing selected.
+    Private Sub LstProvince_MouseClick(sender As Object, e As EventArgs) Handles LstProvince.MouseClick, LstProvince.KeyUp
+        ' MouseClick also fires on the empty area of the list, with nothing selected. KeyUp follows a
+        ' selection made with the keyboard.
         If LstProvince.SelectedIndex = -1 Then Exit Sub
 
         Dim ta As DataTable
@@ -69,11 +70,11 @@ Public Class FrmSelectAddr
         LstAmphur.SelectedIndex = -1
     End Sub
 
-    Private Sub LstAmphur_MouseClick(sender As Object, e As MouseEventArgs) Handles LstAmphur.MouseClick
+    Private Sub LstAmphur_MouseClick(sender As Object, e As EventArgs) Handles LstAmphur.MouseClick, LstAmphur.KeyUp
         If LstAmphur.SelectedIndex = -1 Then Exit Sub
 
         Dim ta As DataTable
-        ta = LoadDistrict(LstAmphur.SelectedValue)
+        ta = LoadDistrict(LstAmphur.SelectedValue, LstProvince.SelectedValue)
         LstDistrict.DataSource = ta
         LstDistrict.ValueMember = "District"
         LstDistrict.DisplayMember = "District"

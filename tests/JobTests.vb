@@ -46,6 +46,16 @@ Public Class JobTests
             Raise(frm, "TxtPostCode_KeyPress", New KeyPressEventArgs(Chr(13)))
             Assert.Equal("กรุงเทพมหานคร", frm.LstProvince.Text)
             Assert.Equal(0, frm.LstAmphur.Items.Count + frm.LstDistrict.Items.Count)
+
+            ' A choice made with the keyboard loads the list below too. The amphur's name is also one
+            ' of Saraburi's: only its own province's district is listed.
+            frm.TxtPostCode.Text = "30230"
+            Raise(frm, "TxtPostCode_KeyPress", New KeyPressEventArgs(Chr(13)))
+            Dim keyUp = GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance)
+            keyUp.Invoke(frm.LstProvince, {New KeyEventArgs(Keys.Down)})
+            frm.LstAmphur.SelectedIndex = 0
+            keyUp.Invoke(frm.LstAmphur, {New KeyEventArgs(Keys.Down)})
+            Assert.Equal({"ท่าช้าง"}, frm.LstDistrict.Items.Cast(Of DataRowView).Select(Function(r) r("District")))
         End Using
     End Sub
 

@@ -129,7 +129,8 @@ Module Program
         Return db
     End Function
 
-    ' RPC of sp_executesql: the statement, the parameters' declaration, then the named values.
+    ' RPC of sp_executesql: the statement, the parameters' declaration, then the named values
+    ' (nvarchar, or integers sent as intn).
     Sub Rpc(db As SqliteConnection, msg As Byte(), w As BinaryWriter)
         Dim r As New BinaryReader(New MemoryStream(msg))
         r.BaseStream.Position = r.ReadInt32()
@@ -143,7 +144,15 @@ Module Program
         While r.BaseStream.Position < msg.Length
             Dim name = U.GetString(r.ReadBytes(r.ReadByte() * 2))
             r.ReadByte()
-            If r.ReadByte() <> &HE7 Then Throw New NotSupportedException("Only nvarchar parameters are taken.")
+            Dim type = r.ReadByte()
+            If type = &H26 Then
+                r.ReadByte()
+                Dim size = r.ReadByte()
+                Dim value As Object = If(size = 8, r.ReadInt64(), If(size = 4, r.ReadInt32(), If(size = 2, r.ReadInt16(), If(size = 1, r.ReadByte(), DBNull.Value))))
+                values.Add(New KeyValuePair(Of String, Object)(name, value))
+                Continue While
+            End If
+            If type <> &HE7 Then Throw New NotSupportedException("Only nvarchar and integer parameters are taken.")
             r.ReadBytes(7)
             Dim length = r.ReadUInt16()
             values.Add(New KeyValuePair(Of String, Object)(name, If(length = &HFFFF, DBNull.Value, U.GetString(r.ReadBytes(length)))))
