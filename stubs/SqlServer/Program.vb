@@ -144,18 +144,19 @@ Module Program
         While r.BaseStream.Position < msg.Length
             Dim name = U.GetString(r.ReadBytes(r.ReadByte() * 2))
             r.ReadByte()
-            Dim type = r.ReadByte()
+            Dim type = r.ReadByte(), value As Object
             If type = &H26 Then
                 r.ReadByte()
                 Dim size = r.ReadByte()
-                Dim value As Object = If(size = 8, r.ReadInt64(), If(size = 4, r.ReadInt32(), If(size = 2, r.ReadInt16(), If(size = 1, r.ReadByte(), DBNull.Value))))
-                values.Add(New KeyValuePair(Of String, Object)(name, value))
-                Continue While
+                value = If(size = 8, r.ReadInt64(), If(size = 4, r.ReadInt32(), If(size = 2, r.ReadInt16(), If(size = 1, r.ReadByte(), DBNull.Value))))
+            ElseIf type = &HE7 Then
+                r.ReadBytes(7)
+                Dim length = r.ReadUInt16()
+                value = If(length = &HFFFF, DBNull.Value, U.GetString(r.ReadBytes(length)))
+            Else
+                Throw New NotSupportedException("Only nvarchar and integer parameters are taken.")
             End If
-            If type <> &HE7 Then Throw New NotSupportedException("Only nvarchar and integer parameters are taken.")
-            r.ReadBytes(7)
-            Dim length = r.ReadUInt16()
-            values.Add(New KeyValuePair(Of String, Object)(name, If(length = &HFFFF, DBNull.Value, U.GetString(r.ReadBytes(length)))))
+            values.Add(New KeyValuePair(Of String, Object)(name, value))
         End While
         Execute(db, values(0).Value, values.Skip(2), w)
     End Sub
