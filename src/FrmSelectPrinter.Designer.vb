@@ -22,29 +22,29 @@ Partial Class FrmSelectPrinter
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.Button1 = New System.Windows.Forms.Button
-        Me.LblBarcode = New System.Windows.Forms.Label
+        Me.CmdOK = New System.Windows.Forms.Button
+        Me.LblSelectPrinter = New System.Windows.Forms.Label
         Me.CmbSelectPrinter = New System.Windows.Forms.ComboBox
         Me.SuspendLayout()
         '
-        'Button1
+        'CmdOK
         '
-        Me.Button1.Location = New System.Drawing.Point(413, 24)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(75, 23)
-        Me.Button1.TabIndex = 34
-        Me.Button1.Text = "OK"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.CmdOK.Location = New System.Drawing.Point(413, 24)
+        Me.CmdOK.Name = "CmdOK"
+        Me.CmdOK.Size = New System.Drawing.Size(75, 23)
+        Me.CmdOK.TabIndex = 34
+        Me.CmdOK.Text = "OK"
+        Me.CmdOK.UseVisualStyleBackColor = True
         '
-        'LblBarcode
+        'LblSelectPrinter
         '
-        Me.LblBarcode.AutoSize = True
-        Me.LblBarcode.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
-        Me.LblBarcode.Location = New System.Drawing.Point(3, 5)
-        Me.LblBarcode.Name = "LblBarcode"
-        Me.LblBarcode.Size = New System.Drawing.Size(80, 16)
-        Me.LblBarcode.TabIndex = 33
-        Me.LblBarcode.Text = "เลือกเครื่องพิมพ์"
+        Me.LblSelectPrinter.AutoSize = True
+        Me.LblSelectPrinter.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(222, Byte))
+        Me.LblSelectPrinter.Location = New System.Drawing.Point(3, 5)
+        Me.LblSelectPrinter.Name = "LblSelectPrinter"
+        Me.LblSelectPrinter.Size = New System.Drawing.Size(80, 16)
+        Me.LblSelectPrinter.TabIndex = 33
+        Me.LblSelectPrinter.Text = "เลือกเครื่องพิมพ์"
         '
         'CmbSelectPrinter
         '
@@ -62,8 +62,8 @@ Partial Class FrmSelectPrinter
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(192, Byte), Integer), CType(CType(128, Byte), Integer))
         Me.ClientSize = New System.Drawing.Size(495, 57)
-        Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.LblBarcode)
+        Me.Controls.Add(Me.CmdOK)
+        Me.Controls.Add(Me.LblSelectPrinter)
         Me.Controls.Add(Me.CmbSelectPrinter)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.Name = "FrmSelectPrinter"
@@ -73,7 +73,7 @@ Partial Class FrmSelectPrinter
         Me.PerformLayout()
 
     End Sub
-    Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents LblBarcode As System.Windows.Forms.Label
+    Friend WithEvents CmdOK As System.Windows.Forms.Button
+    Friend WithEvents LblSelectPrinter As System.Windows.Forms.Label
     Friend WithEvents CmbSelectPrinter As System.Windows.Forms.ComboBox
 End Class

@@ -25,7 +25,7 @@ Public Class FrmSelectPrinter
         CmbSelectPrinter.SelectedIndex = PrinterIndex
     End Sub
 
-    Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
+    Private Sub CmdOK_Click(sender As System.Object, e As System.EventArgs) Handles CmdOK.Click
         If CmbSelectPrinter.SelectedIndex = -1 Then
             MsgBox("ยังไม่ได้เลือกเครื่องพิมพ์", MsgBoxStyle.Critical)
             CmbSelectPrinter.Focus()

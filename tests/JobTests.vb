@@ -65,7 +65,7 @@ Public Class JobTests
             frm.Show()
             Assert.Equal("Slip_Printer", frm.CmbSelectPrinter.Text)
             frm.CmbSelectPrinter.SelectedIndex = frm.CmbSelectPrinter.FindStringExact("Invoice_Printer")
-            frm.Button1.PerformClick()
+            frm.CmdOK.PerformClick()
             Assert.Equal(DialogResult.OK, frm.DialogResult)
             Assert.Equal("Invoice_Printer", frm.PrinterSelected)
         End Using
