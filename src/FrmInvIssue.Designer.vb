@@ -27,7 +27,7 @@ Partial Class FrmInvIssue
         Me.TxtAddr = New System.Windows.Forms.TextBox()
         Me.CmdSelectPrinter = New System.Windows.Forms.Button()
         Me.LblPrinter = New System.Windows.Forms.Label()
-        Me.Label1 = New System.Windows.Forms.Label()
+        Me.LblETaxInvNo = New System.Windows.Forms.Label()
         Me.TxtETaxInvNo = New System.Windows.Forms.TextBox()
         Me.CmdInquiry = New System.Windows.Forms.Button()
         Me.TxtPayload = New System.Windows.Forms.TextBox()
@@ -73,13 +73,13 @@ Partial Class FrmInvIssue
         Me.LblPrinter.Name = "LblPrinter"
         Me.LblPrinter.TabIndex = 4
         '
-        'Label1
+        'LblETaxInvNo
         '
-        Me.Label1.AutoSize = True
-        Me.Label1.Location = New System.Drawing.Point(12, 103)
-        Me.Label1.Name = "Label1"
-        Me.Label1.TabIndex = 5
-        Me.Label1.Text = "เลขที่ใบกำกับภาษี"
+        Me.LblETaxInvNo.AutoSize = True
+        Me.LblETaxInvNo.Location = New System.Drawing.Point(12, 103)
+        Me.LblETaxInvNo.Name = "LblETaxInvNo"
+        Me.LblETaxInvNo.TabIndex = 5
+        Me.LblETaxInvNo.Text = "เลขที่ใบกำกับภาษี"
         '
         'TxtETaxInvNo
         '
@@ -116,7 +116,7 @@ Partial Class FrmInvIssue
         Me.Controls.Add(Me.TxtPayload)
         Me.Controls.Add(Me.CmdInquiry)
         Me.Controls.Add(Me.TxtETaxInvNo)
-        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.LblETaxInvNo)
         Me.Controls.Add(Me.LblPrinter)
         Me.Controls.Add(Me.CmdSelectPrinter)
         Me.Controls.Add(Me.TxtAddr)
@@ -137,7 +137,7 @@ Partial Class FrmInvIssue
     Friend WithEvents TxtAddr As System.Windows.Forms.TextBox
     Friend WithEvents CmdSelectPrinter As System.Windows.Forms.Button
     Friend WithEvents LblPrinter As System.Windows.Forms.Label
-    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents LblETaxInvNo As System.Windows.Forms.Label
     Friend WithEvents TxtETaxInvNo As System.Windows.Forms.TextBox
     Friend WithEvents CmdInquiry As System.Windows.Forms.Button
     Friend WithEvents TxtPayload As System.Windows.Forms.TextBox
