@@ -32,7 +32,7 @@ Public Class FrmSelectAddr
     End Function
 
     Private Sub TxtPostCode_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TxtPostCode.KeyPress
-        If e.KeyChar = Chr(13) Then
+        If e.KeyChar = ControlChars.Cr Then
             Dim ta As DataTable
             ta = LoadProvince(TxtPostCode.Text.Trim)
             ' No province means the postcode is unknown. The lists keep whatever they showed

@@ -26,7 +26,7 @@ Public Class JobTests
             frm.Show()
             Assert.Equal(0, frm.LoadProvince("99999").Rows.Count)
             frm.TxtPostCode.Text = "50200"
-            Raise(frm, "TxtPostCode_KeyPress", New KeyPressEventArgs(Chr(13)))
+            Raise(frm, "TxtPostCode_KeyPress", New KeyPressEventArgs(ControlChars.Cr))
             ' The postcode is on two rows of one province: one entry.
             Assert.Equal(1, frm.LstProvince.Items.Count)
             frm.LstProvince.SelectedIndex = 0
@@ -43,14 +43,14 @@ Public Class JobTests
 
             ' Another postcode empties the lower lists.
             frm.TxtPostCode.Text = "10200"
-            Raise(frm, "TxtPostCode_KeyPress", New KeyPressEventArgs(Chr(13)))
+            Raise(frm, "TxtPostCode_KeyPress", New KeyPressEventArgs(ControlChars.Cr))
             Assert.Equal("กรุงเทพมหานคร", frm.LstProvince.Text)
             Assert.Equal(0, frm.LstAmphur.Items.Count + frm.LstDistrict.Items.Count)
 
             ' A choice made with the keyboard loads the list below too. The amphur's name is also one
             ' of Saraburi's: only its own province's district is listed.
             frm.TxtPostCode.Text = "30230"
-            Raise(frm, "TxtPostCode_KeyPress", New KeyPressEventArgs(Chr(13)))
+            Raise(frm, "TxtPostCode_KeyPress", New KeyPressEventArgs(ControlChars.Cr))
             Dim keyUp = GetType(Control).GetMethod("OnKeyUp", BindingFlags.NonPublic Or BindingFlags.Instance)
             keyUp.Invoke(frm.LstProvince, {New KeyEventArgs(Keys.Down)})
             frm.LstAmphur.SelectedIndex = 0
