@@ -68,9 +68,7 @@ Public Class eTax_AM
     Public Function GetPayload_Inquiry(eTaxInvNo As String) As String
         Dim strSql As String = ""
         Dim dt As New DataTable
-        ' This local shadows the doc_type field, so the lookup table below has to be reached
-        ' through Me.doc_type.
-        Dim doc_type As String = ""
+        Dim document_type As String = ""
 
         ' Single quotes in the invoice number are doubled so the value stays inside the SQL string
         ' literal.
@@ -90,9 +88,9 @@ Public Class eTax_AM
             ' Only DocuType 107 (receipt/tax invoice) and 109 (credit note) are mapped. Any other
             ' value leaves document_type as an empty string.
             Case 107
-                doc_type = Me.doc_type("T03").DocumentType
+                document_type = doc_type("T03").DocumentType
             Case 109
-                doc_type = Me.doc_type("81").DocumentType
+                document_type = doc_type("81").DocumentType
         End Select
 
         Dim deserial_msg As String = ""
@@ -107,7 +105,7 @@ Public Class eTax_AM
         Parameter.Add("tax_id", _tax_id)
         Parameter.Add("branch_code", _brch_code)
         Parameter.Add("invoice_number", eTaxInvNo)
-        Parameter.Add("document_type", doc_type)
+        Parameter.Add("document_type", document_type)
         Parameter.Add("request_file", "PDF")
         Parameter.Add("request_status", "YES")
 
