@@ -93,14 +93,7 @@ Public Class eTax_AM
                 document_type = doc_type("81").DocumentType
         End Select
 
-        Dim deserial_msg As String = ""
-        Dim PayloadDic = New Dictionary(Of String, String)
-        Dim PayloadList = New List(Of Dictionary(Of String, String))
         Dim Parameter = New Dictionary(Of String, String)
-        Dim json = ""
-        Dim splitRes(0) As String
-        Dim byteResult As Byte()
-        Dim is_order = ""
 
         Parameter.Add("tax_id", _tax_id)
         Parameter.Add("branch_code", _brch_code)
@@ -109,8 +102,7 @@ Public Class eTax_AM
         Parameter.Add("request_file", "PDF")
         Parameter.Add("request_status", "YES")
 
-        json = JsonConvert.SerializeObject(Parameter)
-        Return json
+        Return JsonConvert.SerializeObject(Parameter)
     End Function
 
 
